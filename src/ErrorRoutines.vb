@@ -76,6 +76,7 @@ Module ErrorRoutines
         sMessage = BuildMessage(iLineID, excException)
 
         AddToErrorLog(sMessage, 4006)
+        WriteExceptionToFile(sMessage)
 
         miUnhandledCount += 1
 
