@@ -49,19 +49,21 @@ Public Class C1FlexGrid
         Set(ByVal value As String)
             Dim sColumn As String
             Dim sParts() As String
+            Dim oType As Type
             Dim oColumn As DataGridViewColumn
 
             Columns.Clear()
             For Each sColumn In value.Split(";"c)
                 sParts = sColumn.Split(","c)
-                If Type.GetType(sParts(2)) Is GetType(Boolean) Then
+                oType = Type.GetType(sParts(2))
+                If oType Is GetType(Boolean) Then
                     oColumn = New DataGridViewCheckBoxColumn
                 Else
                     oColumn = New DataGridViewTextBoxColumn
                 End If
                 oColumn.Name = sParts(0)
                 oColumn.HeaderText = sParts(1)
-                oColumn.ValueType = Type.GetType(sParts(2))
+                oColumn.ValueType = oType
                 Columns.Add(oColumn)
             Next
         End Set
