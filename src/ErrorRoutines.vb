@@ -146,22 +146,22 @@ Module ErrorRoutines
 
     Public Function WriteExceptionToFile(ByVal sInfo As String) As Boolean
 
-        Dim sw As StreamWriter
         Try
             ' The relative name resolves against the current directory. True appends, so the log
             ' grows across runs.
-            sw = New StreamWriter(msLogFileName, True)
+            Using sw As New StreamWriter(msLogFileName, True)
 
-            With sw
-                .Write(sInfo)
-                .WriteLine()
-                .WriteLine()
-                ' Separator line of 100 asterisks between entries.
-                .Write(StrDup(100, "*"))
-                .WriteLine()
-                .WriteLine()
-                .Close()
-            End With
+                With sw
+                    .Write(sInfo)
+                    .WriteLine()
+                    .WriteLine()
+                    ' Separator line of 100 asterisks between entries.
+                    .Write(StrDup(100, "*"))
+                    .WriteLine()
+                    .WriteLine()
+                    .Close()
+                End With
+            End Using
 
             Return True
         Catch excAny As Exception

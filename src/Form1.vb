@@ -166,9 +166,9 @@ Public Class Form1
         nCount = 0
         With grdPrinters
             ' Only rows whose Checked cell is True are changed, and each one shows the new folder
-            ' at once.
+            ' at once. Row 0 is the header row, whose Checked cell holds the caption.
             For Each oRow In .Rows
-                If oRow.Item("Checked") = True Then
+                If oRow.Index > 0 AndAlso oRow.Item("Checked") = True Then
                     nCount = nCount + 1
                     sPrinter = oRow.Item("Printer")
                     moPooling.SetSpoolDirectory(sPrinter, sSpoolFolder)
@@ -240,6 +240,7 @@ Public Class Form1
             Catch exc As Exception
                 txtResults.AppendText(exc.Message & vbCrLf)
             End Try
+            .Dispose()
             ' Results are appended on every run, so a dashed line separates one restart from the
             ' next.
             txtResults.AppendText(StrDup(60, "-"))

@@ -32,6 +32,7 @@ Public Class clsPooling
         oRegPrinter = moRegPrinters.OpenSubKey(sPrinter, True)
 
         oRegPrinter.SetValue(msSpoolDirectoryFolderXP, sSpoolDirectory)
+        oRegPrinter.Close()
     End Sub
 
     '*********************************************************************
@@ -61,7 +62,8 @@ Public Class clsPooling
         End If
 
         ' Gives Nothing when the printer has no SpoolDirectory value.
-        Return oRegPrinter.GetValue(msSpoolDirectoryFolderXP)
+        GetSpoolDirectory = oRegPrinter.GetValue(msSpoolDirectoryFolderXP)
+        oRegPrinter.Close()
     End Function
 
     '*********************************************************************
@@ -78,7 +80,9 @@ Public Class clsPooling
     End Sub
 
     Public Function CheckRegPrintersOK() As Boolean
-        ' Clearing the flag makes every check reopen the key instead of reusing the first result.
+        ' Clearing the flag makes every check close and reopen the key instead of reusing the first
+        ' result.
+        If moRegPrinters IsNot Nothing Then moRegPrinters.Close()
         mbRegPrintersDone = False
 
         GetRegPrintersIfNec()
@@ -96,10 +100,12 @@ Public Class clsPooling
         oRegPrint = Registry.LocalMachine.OpenSubKey(msPrintFolder2003, False)
         If oRegPrint Is Nothing Then
             MessageBox.Show("System\CurrentControlSet\Control\Print not found")
+            Return False
         End If
 
         ' A missing value reads as Nothing, which converts to 0, so pooling then counts as on.
         iCurrSetting = oRegPrint.GetValue(msValueName2003)
+        oRegPrint.Close()
 
         Return (iCurrSetting = miValueData2003)
 
@@ -116,6 +122,7 @@ Public Class clsPooling
 
         ' An Integer is stored as a DWORD.
         oRegPrint.SetValue(msValueName2003, miValueData2003)
+        oRegPrint.Close()
 
     End Sub
 

@@ -74,12 +74,14 @@ Public Class clsSpoolFolder
                     iSize)
         Catch excAny As Exception
             MessageBox.Show(excAny.Message & "  Determining Spool Folder (C)")
+            Microsoft_API.ClosePrinter(h)
             Return ""
         End Try
 
         ' GetPrinterData returns 0 on success and a Win32 error code otherwise.
         If lRet <> 0 Then
             MessageBox.Show("Error Determining Spool Folder (D)")
+            Microsoft_API.ClosePrinter(h)
             Return ""
         End If
 

@@ -204,11 +204,16 @@ Public Class Row
         moRow = oRow
     End Sub
 
+    Public ReadOnly Property Index() As Integer
+        Get
+            If moRow Is Nothing Then Return 0
+            Return moRow.Index + 1
+        End Get
+    End Property
+
     Public Property Item(ByVal sColumn As String) As Object
         Get
-            ' A blank caption reads as Nothing.
-            If moRow Is Nothing Then Return If(moGrid.Columns(sColumn).HeaderText = "", Nothing, _
-                moGrid.Columns(sColumn).HeaderText)
+            If moRow Is Nothing Then Return moGrid.Columns(sColumn).HeaderText
             Return moRow.Cells(sColumn).Value
         End Get
         Set(ByVal value As Object)
