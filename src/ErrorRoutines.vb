@@ -159,7 +159,6 @@ Module ErrorRoutines
                     .Write(StrDup(100, "*"))
                     .WriteLine()
                     .WriteLine()
-                    .Close()
                 End With
             End Using
 

@@ -217,11 +217,7 @@ Public Class Row
             Return moRow.Cells(sColumn).Value
         End Get
         Set(ByVal value As Object)
-            If moRow Is Nothing Then
-                moGrid.Columns(sColumn).HeaderText = CStr(value)
-            Else
-                moRow.Cells(sColumn).Value = value
-            End If
+            moRow.Cells(sColumn).Value = value
         End Set
     End Property
 End Class
