@@ -73,7 +73,7 @@ Public Class clsPooling
             mbRegPrintersDone = True
             moRegPrinters = Registry.LocalMachine.OpenSubKey(msPrintersFolderXP, False)
             If moRegPrinters Is Nothing Then
-                MessageBox.Show("Software\Microsoft\Windows NT\CurrentVersion\Print\Printers not found")
+                MessageBox.Show(msPrintersFolderXP & " not found")
                 Exit Sub
             End If
         End If
@@ -99,7 +99,7 @@ Public Class clsPooling
 
         oRegPrint = Registry.LocalMachine.OpenSubKey(msPrintFolder2003, False)
         If oRegPrint Is Nothing Then
-            MessageBox.Show("System\CurrentControlSet\Control\Print not found")
+            MessageBox.Show(msPrintFolder2003 & " not found")
             Return False
         End If
 
@@ -116,7 +116,7 @@ Public Class clsPooling
 
         oRegPrint = Registry.LocalMachine.OpenSubKey(msPrintFolder2003, True)
         If oRegPrint Is Nothing Then
-            MessageBox.Show("System\CurrentControlSet\Control\Print not found")
+            MessageBox.Show(msPrintFolder2003 & " not found")
             Exit Sub
         End If
 
