@@ -41,35 +41,35 @@ Public Class clsSpoolFolder
         Dim h As Integer
         Dim bRet As Boolean
         Dim lRet As Integer
-        Dim pdt As Integer
+        Dim iDataType As Integer
         Dim sbDefaultSpoolDirectory As StringBuilder
         Dim iSize As Integer
         Dim sDefSpoolDirectory As String
-        Dim sm As String
+        Dim sServerName As String
 
         sbDefaultSpoolDirectory = New StringBuilder(1024)
 
-        sm = System.Environment.MachineName
+        sServerName = System.Environment.MachineName
         ' OpenPrinter needs a server name in UNC form, so "SERVER" becomes "\\SERVER".
-        If Not sm.StartsWith("\\") Then sm = "\\" & sm
+        If Not sServerName.StartsWith("\\") Then sServerName = "\\" & sServerName
 
         Try
-            bRet = Microsoft_API.OpenPrinter(sm, h, IntPtr.Zero)
+            bRet = Microsoft_API.OpenPrinter(sServerName, h, IntPtr.Zero)
         Catch excAny As Exception
-            MessageBox.Show(excAny.Message & "  Determining Spool Folder (A) for " & sm)
+            MessageBox.Show(excAny.Message & "  Determining Spool Folder (A) for " & sServerName)
             Return ""
         End Try
 
         If Not bRet Then
-            MessageBox.Show("Error Determining Spool Folder (B) for " & sm)
+            MessageBox.Show("Error Determining Spool Folder (B) for " & sServerName)
             Return ""
         End If
 
         Try
-             ' -- r161106:  Changed DefaultSpooldir to DefaultSpoolDirectory
+            ' -- r161106:  Changed DefaultSpooldir to DefaultSpoolDirectory
             '  to address a rare problem when printing across network with
             '  Windows Millenium
-            lRet = Microsoft_API.GetPrinterData(h, "DefaultSpoolDirectory", pdt, _
+            lRet = Microsoft_API.GetPrinterData(h, "DefaultSpoolDirectory", iDataType, _
                     sbDefaultSpoolDirectory, sbDefaultSpoolDirectory.Capacity, _
                     iSize)
         Catch excAny As Exception
