@@ -82,7 +82,6 @@ Public Class clsWindowsVersion
                                 Return WindowsTypeEnum.XP
                             ElseIf .Version.Minor = 2 Then
                                 Return WindowsTypeEnum.Server2003
-                            Else
                             End If
                     End Select
             End Select
