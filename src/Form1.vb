@@ -251,15 +251,10 @@ Public Class Form1
     'Use for testing
     Private Sub picHidden_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles picHidden.DoubleClick
         Dim sMsg As String
-        Dim MB As MessageBoxButtons
-        Dim DR As DialogResult
 
         sMsg = "Generate Unhandled Exception"
-        MB = MessageBoxButtons.YesNo
 
-        DR = MessageBox.Show(sMsg, "", MB)
-
-        If DR = DialogResult.Yes Then
+        If MessageBox.Show(sMsg, "", MessageBoxButtons.YesNo) = DialogResult.Yes Then
             GenUnhandledException()
         End If
     End Sub
